@@ -1214,12 +1214,10 @@ lookLoop:
     End Sub
     Private Sub CheckRegis()
         ' Targ is reused as the path of the lreg file, so any search text it held is lost here.
-        Targ = "C:\users\public\list64\lreg"
-        If Not Directory.Exists("C:\users\public\list64") Then
+        Targ = IO.Path.Combine(Environ("PUBLIC"), "List64", "lreg")
+        If Not Directory.Exists(Path.GetDirectoryName(Targ)) Then
             Try
-                If Not Directory.Exists("C:\users") Then Directory.CreateDirectory("C:\Users")
-                If Not Directory.Exists("C:\users\public") Then Directory.CreateDirectory("C:\Users\Public")
-                If Not Directory.Exists("C:\users\public\list64") Then Directory.CreateDirectory("C:\Users\Public\List64")
+                Directory.CreateDirectory(Path.GetDirectoryName(Targ))
                 CreateLreg("ok")
             Catch ex As Exception
                 wrk = vbCrLf & "CANNOT CREATE THE C:\USERS\PUBLIC\LIST64 DIRECTORY."

@@ -362,17 +362,17 @@ Loop2:
     End Function
 
     Private Sub TxtFile_KeyDown(sender As Object, e As KeyEventArgs) Handles TxtFile.KeyDown
-        If e.KeyCode = vbKeyReturn Then
+        If e.KeyCode = Keys.Return Then
             Call ButtSubmit_Click(sender, e)
         End If
-        If e.KeyCode = vbKeyF1 Then
+        If e.KeyCode = Keys.F1 Then
             Form1.WantHelp = True
             Me.Close()
         End If
     End Sub
 
     Private Sub ddEncode_KeyDown(sender As Object, e As KeyEventArgs) Handles ddEncode.KeyDown
-        If e.KeyCode = vbKeyReturn Then
+        If e.KeyCode = Keys.Return Then
             Call ButtSubmit_Click(sender, e)
         End If
     End Sub

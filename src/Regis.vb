@@ -10,7 +10,7 @@ Public Class Regis
     Dim hldReg As String
 
     Private Sub Regis_Load(sender As Object, e As EventArgs) Handles MyBase.Load
-        Targ = "C:\users\public\list64\lreg"
+        Targ = IO.Path.Combine(Environ("PUBLIC"), "List64", "lreg")
         File.SetAttributes(Targ, FileAttributes.Archive)
         wrk = ""
         Try

@@ -25,7 +25,7 @@ Public Class SetColors
         wrk = ""
 
 
-        Targ = "c:\users\public\list64\lreg"
+        Targ = IO.Path.Combine(Environ("PUBLIC"), "List64", "lreg")
         ' This runs outside the Try, so a missing file throws here.
         File.SetAttributes(Targ, FileAttributes.Archive)
         Try

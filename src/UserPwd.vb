@@ -245,7 +245,7 @@ AfterLogon:
             If Mid(hldReg, 181, 10) = "          " Then
                 Mid(hldReg, 181, 10) = "XXXXX     "
             End If
-            LREGFILE = "C:\users\public\List64\lreg"
+            LREGFILE = IO.Path.Combine(Environ("PUBLIC"), "List64", "lreg")
 
             ' Clear Hidden on the local file before rewriting it, then hide it again.
             IO.File.SetAttributes(LREGFILE, IO.FileAttributes.Archive)
