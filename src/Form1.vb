@@ -316,9 +316,9 @@ ChkKeys:
         Catch
         End Try
         rtBox.Text = wrk
-        ' FSize is used only as a character index at or past the end of the text, which resolves
-        ' to the last line. totLines is therefore that line's 0-based index.
-        totLines = rtBox.GetLineFromCharIndex(CInt(FSize))
+        ' The end of the text resolves to the last line, so totLines is that line's 0-based index.
+        ' FSize would fall short where the box keeps the CRLF that LF was widened into.
+        totLines = rtBox.GetLineFromCharIndex(rtBox.TextLength)
         wrk = TheFile.LastAccessTime.ToShortDateString & "   #Lines: " & totLines.ToString & "  Bytes: " & FSize.ToString
         ' Centers the readout in 50 characters: a 40-character text gets (50 - 40) \ 2 = 5 leading
         ' spaces.
@@ -422,7 +422,7 @@ ChkKeys:
             LabLoading.Visible = False
             rtBox.Text = sb.ToString()
 
-            totLines = rtBox.GetLineFromCharIndex(CInt(FSize))
+            totLines = rtBox.GetLineFromCharIndex(rtBox.TextLength)
             DateAndSize.Text = dt & "   #Lines: " & totLines.ToString & "  Bytes: " & FSize.ToString
             rtBox.Focus()
             HighlightCurrentLine()
