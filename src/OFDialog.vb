@@ -145,7 +145,7 @@ Loop2:
                         Form1.CurrentDir = TxtFile.Text
                     Else
                         If Form1.CurrentDir <> "\" Then
-                            Form1.CurrentDir = Form1.CurrentDir & "\" & TxtFile.Text
+                            Form1.CurrentDir = IO.Path.Combine(Form1.CurrentDir, TxtFile.Text)
                         Else
                             Form1.CurrentDir = "\" & TxtFile.Text
                         End If
@@ -224,7 +224,7 @@ Loop2:
                 Else
                     ' Relative names are resolved against CurrentDir: "C:\docs" and "sub\a.txt"
                     ' give "C:\docs\sub".
-                    Form1.CurrentDir = IO.Path.GetDirectoryName(Form1.CurrentDir & "\" & TxtFile.Text)
+                    Form1.CurrentDir = IO.Path.GetDirectoryName(IO.Path.Combine(Form1.CurrentDir, TxtFile.Text))
                 End If
                 Form1.inpPath = IO.Path.GetFileName(TxtFile.Text)
 
