@@ -315,7 +315,9 @@ ChkKeys:
             End If
         Catch
         End Try
-        rtBox.Text = wrk
+        ' The box holds LF alone, as the Windows RichTextBox does with any line end; Mono's would keep
+        ' the CR and count it in every position.
+        rtBox.Text = wrk.Replace(vbCrLf, vbLf)
         ' The end of the text resolves to the last line, so totLines is that line's 0-based index.
         ' FSize would fall short where the box keeps the CRLF that LF was widened into.
         totLines = rtBox.GetLineFromCharIndex(rtBox.TextLength)
@@ -420,7 +422,7 @@ ChkKeys:
                 sb.Append(S)
             End While
             LabLoading.Visible = False
-            rtBox.Text = sb.ToString()
+            rtBox.Text = sb.ToString().Replace(vbCrLf, vbLf)
 
             totLines = rtBox.GetLineFromCharIndex(rtBox.TextLength)
             DateAndSize.Text = dt & "   #Lines: " & totLines.ToString & "  Bytes: " & FSize.ToString
