@@ -634,7 +634,6 @@ ChkKeys:
         If e.KeyCode = Keys.End Then
             rtBox.SelectionStart = Len(rtBox.Text) - 1
             rtBox.ScrollToCaret()
-            dingOff = True
             firstCharPos = rtBox.GetFirstCharIndexOfCurrentLine()
             rtBox.Select(firstCharPos, 1)
             HighlightCurrentLine()
@@ -744,8 +743,8 @@ SkipDn:
             GoToLine(lineNumber - 10)
         End If
 SkipUp:
-        ' Set by Ctrl+L, Ctrl+R and End, so their key release does not go on to the search and
-        ' toggle keys below.
+        ' Set by Ctrl+L and Ctrl+R, so their key release does not go on to the search and toggle
+        ' keys below. End leaves by its own Exit Sub; a flag set there ate the next command key.
         If dingOff Then
             dingOff = False
             Exit Sub
