@@ -21,4 +21,26 @@ Public Class StartTests
                    Assert.Contains("TEXT apple|pear|plum|", output)
                End Sub)
     End Sub
+
+    <Fact>
+    Sub ImageNameIsRefusedAndAMissingNameLeadsToTheOpenDialog()
+        Ui.Run(Sub()
+                   Dim output = RunProgram(Ui.MakeFile("photo.jpg", "not text"))
+                   Assert.Contains("MSG List64 is a flat-file viewer. " & vbCrLf & "Image files cannot be displayed.", output)
+                   Assert.EndsWith("OFDIALOG" & vbLf & "EXIT 0", output)
+                   output = RunProgram("absent.txt")
+                   Assert.DoesNotContain("Image files", output)
+                   Assert.EndsWith("OFDIALOG" & vbLf & "EXIT 0", output)
+               End Sub)
+    End Sub
+
+    <Fact>
+    Sub XEndsTheProgram()
+        Ui.Run(Sub()
+                   Dim output = RunProgram(Ui.MakeFile("fruit.txt", "apple" & vbLf), "X")
+                   Assert.Contains("HDR fruit.txt", output)
+                   Assert.DoesNotContain("RUNNING", output)
+                   Assert.EndsWith("EXIT 0", output)
+               End Sub)
+    End Sub
 End Class

@@ -22,7 +22,7 @@ Module Starter
                 ticker.Stop()
                 Console.WriteLine("HDR " & main.Hdr.Text.Trim())
                 Console.WriteLine("TEXT " & main.rtBox.Text.Replace(vbCr, "").Replace(vbLf, "|"))
-                If args.Length > 1 Then Ui.Press(main, args(1))
+                If args.Length > 1 Then Ui.Press(main, CType([Enum].Parse(GetType(Keys), args(1)), Keys))
                 Finish("RUNNING", 3)
             End Sub
         ticker.Start()

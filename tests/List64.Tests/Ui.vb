@@ -99,19 +99,47 @@ Friend Module Ui
     End Sub
 
     ''' <summary>
-    ''' Types the keys, in SendKeys notation, into the window of the form as X delivers them, to the
-    ''' control that has the focus. SendKeys itself aims at the window that a window manager has
-    ''' made active, and Xvfb runs none.
+    ''' Presses the keys, each with its Shift and Control, in the window of the form as X delivers them
+    ''' to the control that has the focus. Focus goes back first to the form's active control, as a
+    ''' window manager gives it back when a dialog closes; SendKeys itself aims at the window that a
+    ''' window manager made active, and Xvfb runs none. While the keys are pumped, each is first
+    ''' offered to the control's PreviewKeyDown and command keys, as the program's own message loop does.
     ''' </summary>
-    Sub Press(form As Form, keys As String)
-        GetType(SendKeys).GetMethod("Parse", Hidden).Invoke(Nothing, {keys})
+    Sub Press(form As Form, ParamArray strokes As Keys())
+        ' Mono finds the X key of a virtual key in a table that lacks these keys; they are added.
+        Dim keySyms = DirectCast(GetType(Form).Assembly.GetType("System.Windows.Forms.X11Keyboard").GetField("nonchar_vkey_key", Hidden).GetValue(Nothing), Integer())
+        keySyms(Keys.PageUp) = &HFF55 : keySyms(Keys.PageDown) = &HFF56 : keySyms(Keys.OemPipe) = &H5C : keySyms(Keys.OemQuestion) = &H2F
+        For n = 0 To 11
+            keySyms(Keys.F1 + n) = &HFFBE + n
+        Next
+        Dim addKey = GetType(SendKeys).GetMethod("AddVKey", Hidden, Nothing, {GetType(Integer), GetType(Boolean)}, Nothing)
+        For Each k In strokes
+            Dim held = {Keys.Shift, Keys.Control}.Where(Function(m) (k And m) = m).Select(Function(m) If(m = Keys.Shift, Keys.ShiftKey, Keys.ControlKey)).ToList()
+            held.ForEach(Sub(m) addKey.Invoke(Nothing, {CInt(m), True}))
+            addKey.Invoke(Nothing, {CInt(k And Keys.KeyCode), True})
+            addKey.Invoke(Nothing, {CInt(k And Keys.KeyCode), False})
+            held.ForEach(Sub(m) addKey.Invoke(Nothing, {CInt(m), False}))
+        Next
+        If form.ActiveControl IsNot Nothing AndAlso Not form.ActiveControl.Focused Then form.ActiveControl.Focus()
         Dim queue = DirectCast(GetType(SendKeys).GetField("keys", Hidden).GetValue(Nothing), Collections.Queue)
         GetType(Form).Assembly.GetType("System.Windows.Forms.XplatUI").GetMethod("SendInput", Hidden).Invoke(Nothing, {form.Handle, queue})
         queue.Clear()
+        Dim filter As New KeyFilter()
+        Application.AddMessageFilter(filter)
         For i = 1 To 5
             Application.DoEvents()
         Next
+        Application.RemoveMessageFilter(filter)
     End Sub
+
+    Private Class KeyFilter
+        Implements IMessageFilter
+        Function PreFilterMessage(ByRef m As Message) As Boolean Implements IMessageFilter.PreFilterMessage
+            Dim target = Control.FromHandle(m.HWnd)
+            Return m.Msg >= &H100 AndAlso m.Msg <= &H108 AndAlso target IsNot Nothing AndAlso
+                target.PreProcessControlMessage(m) = PreProcessControlState.MessageProcessed
+        End Function
+    End Class
 
     ''' <summary>Raises a control's event as the mouse or a key would, through its On... method.</summary>
     Sub Raise(control As Control, name As String, args As EventArgs)
