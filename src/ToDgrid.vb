@@ -56,7 +56,8 @@ Public Class ToDgrid
             End If
             If (Tc = 1 And hasHdrs = False) Or Tc > 1 Then
                 Try
-                    fullRow = Parser.ReadFields()
+                    ' Without headers the first record, already read into Hdr, is typed as it is.
+                    fullRow = If(Tc = 1, Hdr, Parser.ReadFields())
                 Catch
                     ' A failure beyond Form1.totLines ends the pass without a message.
                     If Tc > Form1.totLines Then
