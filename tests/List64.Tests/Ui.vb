@@ -16,6 +16,7 @@ Friend Module Ui
     Friend PublicDir As String
     Friend ReadOnly Stubs As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs"))
     Private ReadOnly Answers As New Queue(Of Action(Of Form))
+    Private ReadOnly Failures As New List(Of Exception)
     Private ReadOnly Answered As New List(Of Form)
     Private Const Hidden = BindingFlags.NonPublic Or BindingFlags.Static Or BindingFlags.Instance
 
@@ -33,6 +34,7 @@ Friend Module Ui
                     Using Watch()
                         body()
                     End Using
+                    If Failures.Count > 0 Then Throw Failures(0)
                 Catch ex As Exception
                     failure = ex
                 Finally
@@ -50,7 +52,7 @@ Friend Module Ui
 
     ''' <summary>Answers dialogs on this thread until the returned timer is disposed.</summary>
     Function Watch() As IDisposable
-        Messages.Clear() : Dialogs.Clear() : Answers.Clear() : Answered.Clear()
+        Messages.Clear() : Dialogs.Clear() : Answers.Clear() : Answered.Clear() : Failures.Clear()
         Dim ticker As New Windows.Forms.Timer With {.Interval = 40}
         AddHandler ticker.Tick, AddressOf AnswerDialog
         ticker.Start()
@@ -82,7 +84,14 @@ Friend Module Ui
             dlg.BeginInvoke(New Action(AddressOf dlg.Close))
         ElseIf Answers.Count > 0 Then
             Dim act = Answers.Dequeue()
-            dlg.BeginInvoke(New Action(Sub() act(dlg)))
+            dlg.BeginInvoke(New Action(Sub()
+                                           Try
+                                               act(dlg)
+                                           Catch ex As Exception
+                                               Failures.Add(ex)
+                                               dlg.Close()
+                                           End Try
+                                       End Sub))
         Else
             dlg.BeginInvoke(New Action(AddressOf dlg.Close))
         End If
