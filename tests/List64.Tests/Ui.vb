@@ -14,6 +14,7 @@ Friend Module Ui
     Friend Messages As New List(Of String)
     Friend Dialogs As New List(Of String)
     Friend PublicDir As String
+    Friend LastMessage As List64.MsgForm
     Friend ReadOnly Stubs As String = IO.Path.GetFullPath(IO.Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "..", "..", "..", "..", "..", "stubs"))
     Private ReadOnly Answers As New Queue(Of Action(Of Form))
     Private ReadOnly Failures As New List(Of Exception)
@@ -34,18 +35,20 @@ Friend Module Ui
                     Using Watch()
                         body()
                     End Using
-                    If Failures.Count > 0 Then Throw Failures(0)
                 Catch ex As Exception
                     failure = ex
                 Finally
+                    ' A failed answer comes first: what the test saw after it follows from it.
+                    If Failures.Count > 0 Then failure = Failures(0)
                     For Each f In Application.OpenForms.Cast(Of Form)().ToList()
                         f.Dispose()
                     Next
                 End Try
             End Sub)
         t.SetApartmentState(ApartmentState.STA)
+        t.IsBackground = True
         t.Start()
-        t.Join()
+        If Not t.Join(TimeSpan.FromMinutes(3)) Then Throw New TimeoutException("a dialog was left open: " & String.Join(", ", Dialogs))
         Environment.CurrentDirectory = startDir
         If failure IsNot Nothing Then Throw New Exception(failure.ToString())
     End Sub
@@ -78,6 +81,8 @@ Friend Module Ui
         Dim msg = TryCast(dlg, List64.MsgForm)
         If msg IsNot Nothing Then
             Messages.Add(msg.MsgText)
+            LastMessage = msg
+            If msg.LinkList64.Visible Then Dialogs.Add("purchase link")
             dlg.BeginInvoke(New Action(AddressOf msg.Button1.PerformClick))
         ElseIf dlg.GetType().Name = "MessageBoxForm" Then
             Messages.Add(CStr(dlg.GetType().GetField("msgbox_text", Hidden).GetValue(dlg)))
@@ -170,6 +175,11 @@ Friend Module Ui
         main.Show()
         WaitFor(Function() main.rtBox.Text <> "", "the file's text")
         Return main
+    End Function
+
+    ''' <summary>The registration record of this test's PUBLIC folder.</summary>
+    Function Record() As String
+        Return IO.Path.Combine(PublicDir, "List64", "lreg")
     End Function
 
     ''' <summary>Writes a file of the test's own into its PUBLIC folder and returns its full path.</summary>
