@@ -319,7 +319,7 @@ ChkKeys:
         ' the CR and count it in every position.
         rtBox.Text = wrk.Replace(vbCrLf, vbLf)
         ' The end of the text resolves to the last line, so totLines is that line's 0-based index.
-        ' FSize would fall short where the box keeps the CRLF that LF was widened into.
+        ' FSize counts bytes, not the characters the box holds.
         totLines = rtBox.GetLineFromCharIndex(rtBox.TextLength)
         wrk = TheFile.LastAccessTime.ToShortDateString & "   #Lines: " & totLines.ToString & "  Bytes: " & FSize.ToString
         ' Centers the readout in 50 characters: a 40-character text gets (50 - 40) \ 2 = 5 leading

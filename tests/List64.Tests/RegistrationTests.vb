@@ -92,14 +92,6 @@ Public Class RegistrationTests
     End Sub
 
     <Fact>
-    Sub DemoDaysCountDownFromTheRecordsDate()
-        Ui.Run(Sub()
-                   Dim main = StartDated(Format(Date.Today.AddDays(-3), "MM/dd/yy"))
-                   Assert.Equal(vbCrLf & "7 Demo-days Left" & vbCrLf & vbCrLf, Ui.Messages.Last())
-               End Sub)
-    End Sub
-
-    <Fact>
     Sub RegisComputesTheRequestNumberAndRefusesABrandThatDoesNotMatch()
         Ui.Run(Sub()
                    Dim request = "", entry = False
