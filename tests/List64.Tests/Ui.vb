@@ -120,12 +120,7 @@ Friend Module Ui
     ''' offered to the control's PreviewKeyDown and command keys, as the program's own message loop does.
     ''' </summary>
     Sub Press(form As Form, ParamArray strokes As Keys())
-        ' Mono finds the X key of a virtual key in a table that lacks these keys; they are added.
-        Dim keySyms = DirectCast(GetType(Form).Assembly.GetType("System.Windows.Forms.X11Keyboard").GetField("nonchar_vkey_key", Hidden).GetValue(Nothing), Integer())
-        keySyms(Keys.PageUp) = &HFF55 : keySyms(Keys.PageDown) = &HFF56 : keySyms(Keys.OemPipe) = &H5C : keySyms(Keys.OemQuestion) = &H2F
-        For n = 0 To 11
-            keySyms(Keys.F1 + n) = &HFFBE + n
-        Next
+        If Not KeySymsAdded Then KeySymsAdded = AddKeySyms()
         Dim addKey = GetType(SendKeys).GetMethod("AddVKey", Hidden, Nothing, {GetType(Integer), GetType(Boolean)}, Nothing)
         For Each k In strokes
             Dim held = {Keys.Shift, Keys.Control}.Where(Function(m) (k And m) = m).Select(Function(m) If(m = Keys.Shift, Keys.ShiftKey, Keys.ControlKey)).ToList()
@@ -145,6 +140,18 @@ Friend Module Ui
         Next
         Application.RemoveMessageFilter(filter)
     End Sub
+
+    Private KeySymsAdded As Boolean
+
+    ''' <summary>Mono finds the X key of a virtual key in a table that lacks these keys; they are added.</summary>
+    Private Function AddKeySyms() As Boolean
+        Dim keySyms = DirectCast(GetType(Form).Assembly.GetType("System.Windows.Forms.X11Keyboard").GetField("nonchar_vkey_key", Hidden).GetValue(Nothing), Integer())
+        keySyms(Keys.PageUp) = &HFF55 : keySyms(Keys.PageDown) = &HFF56 : keySyms(Keys.OemPipe) = &H5C : keySyms(Keys.OemQuestion) = &H2F
+        For n = 0 To 11
+            keySyms(Keys.F1 + n) = &HFFBE + n
+        Next
+        Return True
+    End Function
 
     Private Class KeyFilter
         Implements IMessageFilter

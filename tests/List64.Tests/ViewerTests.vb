@@ -5,6 +5,8 @@ Public Class ViewerTests
         Return String.Concat(Enumerable.Range(1, count).Select(Function(i) "line " & i.ToString("000") & " abcdefghijklmnopqrstuvwxyz" & vbLf))
     End Function
 
+    Private Const Figs = "one Fig" & vbLf & "two fig" & vbLf & "three FIG" & vbLf
+
     Private Shared Function Readout(main As List64.Form1) As String
         Return main.LinNoT.Text.Trim()
     End Function
@@ -105,7 +107,7 @@ Public Class ViewerTests
     <Fact>
     Sub SearchFindsNextAndPreviousAndWraps()
         Ui.Run(Sub()
-                   Dim main = Ui.Start(Ui.MakeFile("find.txt", "one Fig" & vbLf & "two fig" & vbLf & "three FIG" & vbLf))
+                   Dim main = Ui.Start(Ui.MakeFile("find.txt", Figs))
                    Ui.Answer(Of Form)(Sub(box) Ui.Reply(box, "fig"))
                    Ui.Press(main, Keys.OemPipe)
                    Assert.StartsWith("1, 5, 5 ", Readout(main))
@@ -121,7 +123,7 @@ Public Class ViewerTests
     <Fact>
     Sub CaseSensitiveSearchAndTheSearchMessages()
         Ui.Run(Sub()
-                   Dim main = Ui.Start(Ui.MakeFile("find.txt", "one Fig" & vbLf & "two fig" & vbLf & "three FIG" & vbLf))
+                   Dim main = Ui.Start(Ui.MakeFile("find.txt", Figs))
                    Ui.Press(main, Keys.F3)
                    Assert.Contains("USE '\' TO START A SEARCH", Ui.Messages.Last())
                    Ui.Answer(Of Form)(Sub(box) Ui.Reply(box, "FIG"))
