@@ -1120,6 +1120,7 @@ lookLoop:
             Catch
                 Tr = 0
             End Try
+            If Tr < 0 Then Tr = 0   ' Mono returns -1 for a negative line rather than throwing
             rtBox.SelectionStart = Tr
             rtBox.ScrollToCaret()
             rtBox.SelectionStart = Tq
@@ -1154,6 +1155,7 @@ lookLoop:
             Catch
                 Tr = 0
             End Try
+            If Tr < 0 Then Tr = 0   ' Mono returns -1 for a negative line rather than throwing
             rtBox.SelectionStart = Tr
             rtBox.ScrollToCaret()
             rtBox.Select(Tq, 0)

@@ -105,6 +105,19 @@ Public Class ViewerTests
     End Sub
 
     <Fact>
+    Sub GoToLineAndSearchReachALineAboveTheViewFromTheEnd()
+        Ui.Run(Sub()
+                   Dim main = Ui.Start(Ui.MakeFile("many.txt", Numbered(120)))
+                   Ui.Answer(Of Form)(Sub(box) Ui.Reply(box, "3"))
+                   Ui.Press(main, Keys.End, Keys.G)
+                   Assert.StartsWith("3, 1, 73 ", Readout(main))
+                   Ui.Answer(Of Form)(Sub(box) Ui.Reply(box, "line 002"))
+                   Ui.Press(main, Keys.End, Keys.OemPipe)
+                   Assert.StartsWith("2, 1, 37 ", Readout(main))
+               End Sub)
+    End Sub
+
+    <Fact>
     Sub SearchFindsNextAndPreviousAndWraps()
         Ui.Run(Sub()
                    Dim main = Ui.Start(Ui.MakeFile("find.txt", Figs))
