@@ -74,6 +74,7 @@ Public Class ToDgrid
                         AsayMsg.ShowDialog()
                         AsayMsg.Dispose()
                     End Using
+                    eFlg = 1
                     Me.Close()
                     Exit Sub
                 End Try
@@ -99,6 +100,7 @@ Public Class ToDgrid
                                 AsayMsg.ShowDialog()
                                 AsayMsg.Dispose()
                             End Using
+                            eFlg = 1
                             Me.Close()
                             Exit Sub
                         End Try
@@ -133,6 +135,7 @@ Public Class ToDgrid
                     AsayMsg.ShowDialog()
                     AsayMsg.Dispose()
                 End Using
+                eFlg = 1
                 Me.Close() : Exit Sub
             End If
         End If
@@ -155,6 +158,8 @@ Public Class ToDgrid
     ''' Second pass: builds the table from nCols, then loads the rows.
     ''' </summary>
     Private Sub ToDgrid_Shown(sender As Object, e As EventArgs) Handles MyBase.Shown
+        ' Mono still raises Shown on a form that Load closed; eFlg marks that close.
+        If eFlg = 1 Then Exit Sub
         Dim DS As DataSet = New DataSet()
         Dim Row As DataRow
         Dim Tc As Integer

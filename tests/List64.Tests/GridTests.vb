@@ -146,9 +146,14 @@ Public Class GridTests
                    OpenGrid(main, "TAB", True, Nothing)
                    Assert.Equal("UNABLE TO FIND DELIMITER OF 'TAB'" & vbCrLf & "IN THE FIRST ROW OF THE FILE.", Ui.Messages.Last())
                    main.Dispose()
-                   main = Ui.Start(Ui.MakeFile("short.csv", "a,b,c" & vbLf & "1,2,3" & vbLf & "4,5" & vbLf))
+                   main = Ui.Start(Ui.MakeFile("short.csv", "a,b,c" & vbLf & "1,2,3" & vbLf & "4,5" & vbLf & "7,8,9" & vbLf))
+                   Dim before = Ui.Dialogs.Count
                    OpenGrid(main, "COMMA", False, Nothing)
                    Assert.Equal("INCONSISTENT COLUMN COUNT IN ROW 3" & vbCrLf & " OF THE FILE.", Ui.Messages.Last())
+                   ' No grid opens after the message, and the viewer goes on.
+                   Assert.Equal({"AttDgrid", "MsgForm"}, Ui.Dialogs.Skip(before))
+                   Ui.Press(main, Keys.Down)
+                   Assert.StartsWith("2, 1, 7 ", main.LinNoT.Text.Trim())
                    main.Dispose()
                    main = Ui.Start(Ui.MakeFile("long.csv", String.Concat(Enumerable.Repeat("1,2" & vbLf, 10001))))
                    Dim opened = Ui.Dialogs.Count
