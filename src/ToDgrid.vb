@@ -28,10 +28,9 @@ Public Class ToDgrid
         Dim Tc As Integer
         Dim Strm As System.IO.MemoryStream
         Dim fullRow() As String
-        Dim enc As System.Text.ASCIIEncoding
-        enc = New System.Text.ASCIIEncoding()
-        ' ASCIIEncoding turns every non-ASCII character into '?', so both passes see the same
-        ' altered text.
+        Dim enc As System.Text.UTF8Encoding
+        enc = New System.Text.UTF8Encoding()
+        ' UTF-8 carries every character of the text, so both passes see it as the viewer shows it.
         Strm = New System.IO.MemoryStream(enc.GetBytes(Form1.rtBox.Text))
         Dim Parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(Strm)
         Parser.TextFieldType = FileIO.FieldType.Delimited
@@ -208,10 +207,10 @@ Public Class ToDgrid
             dGrid.ColumnHeadersBorderStyle = DataGridViewHeaderBorderStyle.Single
         End With
 
-        Dim enc As System.Text.ASCIIEncoding
+        Dim enc As System.Text.UTF8Encoding
         Dim Strm As System.IO.MemoryStream
         Dim fullRow() As String
-        enc = New System.Text.ASCIIEncoding()
+        enc = New System.Text.UTF8Encoding()
         Strm = New System.IO.MemoryStream(enc.GetBytes(Form1.rtBox.Text))
         Dim Parser As New Microsoft.VisualBasic.FileIO.TextFieldParser(Strm)
         Parser.TextFieldType = FileIO.FieldType.Delimited
@@ -231,7 +230,9 @@ Public Class ToDgrid
                         ' failing conversion.
                         If fullRow(Tq) = "-" Or fullRow(Tq) = "+" Then fullRow(Tq) = ""
                         If fullRow(Tq) <> "" Then  'Blank
-                            Row(Tq) = fullRow(Tq)
+                            ' A numeric column converts as IsNumeric read it in Load, so "1e3" or a
+                            ' currency sign is not left to the table's stricter Decimal parse.
+                            If Mid(nCols, Tq + 1, 1) = "N" Then Row(Tq) = CDec(fullRow(Tq)) Else Row(Tq) = fullRow(Tq)
                         End If
                     Next 'Tq
                 End With  '## Add row to datatable

@@ -42,6 +42,12 @@ Public Class GridTests
                    Assert.Equal({"name:String:NotSet", "qty:Decimal:MiddleRight", "price:Decimal:MiddleRight"}, cols)
                    Assert.Equal({1}, selected)
                    Assert.Equal(2.25D, pear)
+                   ' A number IsNumeric takes but Decimal's own parse does not, and a character past ASCII.
+                   main.Dispose()
+                   main = Ui.Start(Ui.MakeFile("fig.csv", "name,qty" & vbLf & "fig" & vbNullChar & ",1e3" & vbLf))
+                   Dim cells As Object() = Nothing
+                   OpenGrid(main, "COMMA", True, Sub(grid) cells = {grid.dGrid(0, 0).Value, grid.dGrid(1, 0).Value})
+                   Assert.Equal({"fig" & Chr(254), 1000D}, cells)
                End Sub)
     End Sub
 
