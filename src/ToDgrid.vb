@@ -173,12 +173,12 @@ Public Class ToDgrid
                     If Mid(Me.nCols, Tq, 1) = "N" Then
                         Try
                             ' A repeated header throws on Add. Only that error is handled,
-                            ' recognised by its message text, and the copy is renamed with the
+                            ' recognised by its exception type, and the copy is renamed with the
                             ' next XCol letter. Example: a second "Amount" becomes "Amount-A" and
                             ' a third "Amount-B".
                             tbl.Columns.Add(Hdr(Tq - 1), Type.GetType("System.Decimal"))
                         Catch ex As Exception
-                            If InStr(ex.Message, "already belongs") > 0 Then
+                            If TypeOf ex Is DuplicateNameException Then
                                 numAdded += 1
                                 tbl.Columns.Add(Hdr(Tq - 1) & "-" & XCol(numAdded), Type.GetType("System.Decimal"))
                             End If
@@ -187,7 +187,7 @@ Public Class ToDgrid
                         Try
                             tbl.Columns.Add(Hdr(Tq - 1), Type.GetType("System.String"))
                         Catch ex As Exception
-                            If InStr(ex.Message, "already belongs") > 0 Then
+                            If TypeOf ex Is DuplicateNameException Then
                                 numAdded += 1
                                 tbl.Columns.Add(Hdr(Tq - 1) & "-" & XCol(numAdded), Type.GetType("System.String"))
                             End If
