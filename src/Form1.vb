@@ -469,11 +469,11 @@ ChkKeys:
             rtBox.SelectionBackColor = LoadColor(42)
             rtBox.SelectionColor = LoadColor(51)
             rtBox.Select(clpStart, 0)
-            ' Mid is 1-based, so Mid(text, clpStart, clpLength) begins one character before the
-            ' 0-based selection: start 10 with length 5 reads indexes 9 to 14. A start of 0
-            ' becomes 1, which also keeps clpStart above 0 for ClearClip.
+            ' A start of 0 becomes 1, which keeps clpStart above 0 for ClearClip. The copy takes
+            ' the selection itself: Mid is 1-based, so it starts at SelectionStart + 1, and
+            ' clpLength holds one character more than was selected.
             If clpStart = 0 Then clpStart = 1
-            wrk = Mid(rtBox.Text, clpStart, clpLength)
+            wrk = Mid(rtBox.Text, rtBox.SelectionStart + 1, clpLength - 1)
             ' The text box holds LF-only breaks; they are widened so the clipboard gets CRLF.
             wrk = wrk.Replace(vbLf, vbCrLf)
             ' SetText throws on empty text or when another process holds the clipboard. Either way
