@@ -338,8 +338,9 @@ AfterLogon:
         procStartInfo.CreateNoWindow = True
         Dim aProcess = Process.Start(procStartInfo)
         aProcess.WaitForExit(timeout)
-        ' The exit code comes back as text, and "0" means net.exe succeeded.
-        result = aProcess.ExitCode
+        ' The exit code comes back as text, and "0" means net.exe succeeded. A net.exe still
+        ' running after the timeout has none, and its "" counts as a failure.
+        If aProcess.HasExited Then result = aProcess.ExitCode
         aProcess.Close()
 
         Return result
