@@ -53,7 +53,7 @@ Public Class OFDialog
             Form1.CurrentDir = Path.GetDirectoryName(curr.FileName)
             ' inpPath ends up holding only the name, and the folder goes to CurrentDir.
             Form1.inpPath = Path.GetFileName(curr.FileName)
-            ChDir(Directory.GetDirectoryRoot(curr.FileName))
+            ChDir(Form1.CurrentDir)
         End If
 
         curr = Nothing
