@@ -75,9 +75,9 @@ Public Class Form1
             inpPath = cmds(1)
             Tq = InStr(inpPath, ".")
             If Tq > 0 Then
-                ' The text after the first dot is looked up as a substring of this list. A
+                ' The text after the first dot is looked up as a whole word of this list. A
                 ' matching file is refused, and Form1_Shown then offers the open dialog.
-                If InStr("jpg png tiff pdf bmp", LCase(Mid(inpPath, Tq + 1))) > 0 Then
+                If InStr(" jpg png tiff pdf bmp ", " " & LCase(Mid(inpPath, Tq + 1)) & " ") > 0 Then
                     wrk = vbCrLf & "List64 is a flat-file viewer. " & vbCrLf
                     wrk = wrk & "Image files cannot be displayed." & vbCrLf & vbCrLf
                     Using NewMsg = New MsgForm

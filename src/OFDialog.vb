@@ -69,9 +69,9 @@ Public Class OFDialog
 
             Tq = InStr(TxtFile.Text, ".")
             If Tq <> 0 Then
-                ' Everything after the first dot is searched for in this list, so "photo.png" is
-                ' refused.
-                If InStr("jpg png tiff pdf bmp", LCase(Mid(TxtFile.Text, Tq + 1))) > 0 Then    ' file cannot be displayed - flat file viewer
+                ' Everything after the first dot is searched for as a whole word of this list, so
+                ' "photo.png" is refused.
+                If InStr(" jpg png tiff pdf bmp ", " " & LCase(Mid(TxtFile.Text, Tq + 1)) & " ") > 0 Then    ' file cannot be displayed - flat file viewer
                     wrk = vbCrLf & "List64 is a flat-file viewer. " & vbCrLf
                     wrk = wrk & "Image files cannot be displayed." & vbCrLf & vbCrLf
                     Using msg = New MsgForm()
