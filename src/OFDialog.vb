@@ -151,7 +151,7 @@ Loop2:
                         End If
                     End If
 
-                    CurrDir.Text = TxtFile.Text
+                    CurrDir.Text = Form1.CurrentDir
                     If Mid(TxtFile.Text, 1, 2) <> "\\" Then
                         ChDir(Form1.CurrentDir)
                     Else
