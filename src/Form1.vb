@@ -93,8 +93,9 @@ Public Class Form1
             ' later resolve inpPath against the current directory.
             If Path.GetDirectoryName(inpPath) <> "" Then
                 CurrentDir = Path.GetDirectoryName(inpPath)
-                inpPath = Path.GetFileName(inpPath)
-                ' UNC paths, starting with \\, are never passed to ChDir.
+                ' UNC paths, starting with \\, are never passed to ChDir, so they keep their full
+                ' path in inpPath, as OFDialog leaves them.
+                If Mid(CurrentDir, 1, 2) <> "\\" Then inpPath = Path.GetFileName(inpPath)
                 If Mid(CurrentDir, 1, 2) <> "\\" Then ChDir(CurrentDir)
             End If
         End If
@@ -286,6 +287,7 @@ ChkKeys:
         Try
             wrk = objReader.ReadToEnd
         Catch ex As Exception
+            objReader.Close()
             LoadLargeFile(TheFile.LastAccessTime().ToShortDateString())
             Exit Sub
         End Try
