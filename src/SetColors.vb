@@ -36,6 +36,7 @@ Public Class SetColors
             orgReg = hldReg
             FileClose(wrkI)
         Catch
+            FileClose(wrkI)
         End Try
         ' Only Hidden is restored, not whatever attributes the file had before.
         File.SetAttributes(Targ, FileAttributes.Hidden)

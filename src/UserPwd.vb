@@ -83,6 +83,7 @@ Public Class UserPwd
                     TxtUser.Visible = True
                     TxtPwd.Visible = True
                     ButtPw.Visible = True
+                    Cursor = Cursors.Default
                     Exit Sub
                 End Try
                 '----(Restore cursor)
@@ -152,6 +153,7 @@ NoPCfound:
                     msgnow.ShowDialog()
                     msgnow.Dispose()
                 End Using
+                Cursor = Cursors.Default
                 Exit Sub
             End If
 AfterLogon:
