@@ -95,8 +95,10 @@ Public Class Form1
                 CurrentDir = Path.GetDirectoryName(inpPath)
                 ' UNC paths, starting with \\, are never passed to ChDir, so they keep their full
                 ' path in inpPath, as OFDialog leaves them.
-                If Mid(CurrentDir, 1, 2) <> "\\" Then inpPath = Path.GetFileName(inpPath)
-                If Mid(CurrentDir, 1, 2) <> "\\" Then ChDir(CurrentDir)
+                If Mid(CurrentDir, 1, 2) <> "\\" Then
+                    inpPath = Path.GetFileName(inpPath)
+                    ChDir(CurrentDir)
+                End If
             End If
         End If
         CurrDrv = "C:"
