@@ -39,7 +39,6 @@ Public Class Form1
     Dim wrkX As String
     Dim clpStart As Integer
     Dim clpLength As Integer
-    Dim Belrarix As Boolean
     Dim evalOver As Boolean = False
     Dim inSubmit As Boolean = False
     Dim VScrollWid As Integer
@@ -342,7 +341,7 @@ ChkKeys:
         End If
         ' Recomputed after the width change. A nonzero StartLinT is what FormatHdr and MouseDown
         ' take as a loaded file.
-        StartLinT = CInt(LinNoT.Left - rtBox.Left) / rtBox.Width
+        StartLinT = (LinNoT.Left - rtBox.Left) / rtBox.Width
         FormatHdr()
         ' readme.txt is shown word-wrapped from the top.
         If InStr(LCase(inpPath), "readme.txt") > 0 Then
@@ -945,13 +944,13 @@ SkipUp:
                         prevLastCharPos = rtBox.TextLength
                     End If
                     rtBox.SelectionStart = prevFirstCharPos
-                    rtBox.SelectionLength = CInt(prevLastCharPos - prevFirstCharPos)
+                    rtBox.SelectionLength = prevLastCharPos - prevFirstCharPos
                     rtBox.SelectionBackColor = LoadColor(24)
                     rtBox.SelectionColor = LoadColor(33)
                 End If
             End If
             rtBox.SelectionStart = firstCharPos
-            rtBox.SelectionLength = CInt(lastCharPos - firstCharPos)
+            rtBox.SelectionLength = lastCharPos - firstCharPos
             If rtBox.SelectionLength > 0 Then
                 rtBox.SelectionBackColor = LoadColor(42)
                 rtBox.SelectionColor = LoadColor(51)
@@ -1004,7 +1003,7 @@ SkipFix:
             If Asc(wrk) = 13 Then wrkX = "CR"
             If Asc(wrk) = 254 Then
                 wrkX = "NUL"
-                wrk = Chr(0)
+                wrk = vbNullChar
             End If
             LinNoT.Text = lineNumber.ToString & ", " & (charPos + 1).ToString & ", " & fPosWithCrLf.ToString & "  Asc: " & Asc(wrk).ToString & " (" & wrkX & ")"
             FormatHdr()
