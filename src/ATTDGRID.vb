@@ -48,7 +48,7 @@ Public Class AttDgrid
         End If
         wrk = ddDelim.SelectedItem
         If wrk = "TAB" Then
-            deLim = Chr(9)
+            deLim = vbTab
         End If
         If Mid(wrk, 1, 4) = "PIPE" Then
             deLim = "|"

@@ -63,15 +63,15 @@ Public Class ToDgrid
                         Exit While
                     End If
                     Dim xdel As String = deLim
-                    If deLim = Chr(9) Then xdel = "TAB"
+                    If deLim = vbTab Then xdel = "TAB"
                     wrk = "UNABLE TO FIND DELIMITER OF '" & xdel & "'" & vbCrLf
                     wrk &= "IN ROW " & Tc.ToString & " OF THE FILE."
                     Parser.Close()
                     Parser = Nothing : Strm = Nothing : enc = Nothing
-                    Using AsayMsg As New MsgForm
-                        AsayMsg.MsgText = wrk
-                        AsayMsg.ShowDialog()
-                        AsayMsg.Dispose()
+                    Using NewMsg As New MsgForm
+                        NewMsg.MsgText = wrk
+                        NewMsg.ShowDialog()
+                        NewMsg.Dispose()
                     End Using
                     eFlg = 1
                     Me.Close()
@@ -94,10 +94,10 @@ Public Class ToDgrid
                             wrk &= " OF THE FILE."
                             Parser.Close()
                             Parser = Nothing : Strm = Nothing : enc = Nothing
-                            Using AsayMsg As New MsgForm
-                                AsayMsg.MsgText = wrk
-                                AsayMsg.ShowDialog()
-                                AsayMsg.Dispose()
+                            Using NewMsg As New MsgForm
+                                NewMsg.MsgText = wrk
+                                NewMsg.ShowDialog()
+                                NewMsg.Dispose()
                             End Using
                             eFlg = 1
                             Me.Close()
@@ -126,13 +126,13 @@ Public Class ToDgrid
         If numCols = 1 Then
             If InStr(Form1.rtBox.Lines(0), Me.deLim) = 0 Then
                 Dim xdel As String = deLim
-                If deLim = Chr(9) Then xdel = "TAB"
+                If deLim = vbTab Then xdel = "TAB"
                 wrk = "UNABLE TO FIND DELIMITER OF '" & xdel & "'" & vbCrLf
                 wrk &= "IN THE FIRST ROW OF THE FILE."
-                Using AsayMsg As New MsgForm
-                    AsayMsg.MsgText = wrk
-                    AsayMsg.ShowDialog()
-                    AsayMsg.Dispose()
+                Using NewMsg As New MsgForm
+                    NewMsg.MsgText = wrk
+                    NewMsg.ShowDialog()
+                    NewMsg.Dispose()
                 End Using
                 eFlg = 1
                 Me.Close() : Exit Sub
@@ -260,10 +260,10 @@ Public Class ToDgrid
             Else
                 wrk = wrk & "1ST TEN WERE: " & tStrd
             End If
-            Using AsayMsg As New MsgForm
-                AsayMsg.MsgText = wrk
-                AsayMsg.ShowDialog()
-                AsayMsg.Dispose()
+            Using NewMsg As New MsgForm
+                NewMsg.MsgText = wrk
+                NewMsg.ShowDialog()
+                NewMsg.Dispose()
             End Using
         End If
         dGrid.DataSource = tbl
@@ -274,10 +274,10 @@ Public Class ToDgrid
         Catch
             wrk = "EROR: THIS DATA WAS NOT ABLE TO BE PARSED, " & vbCrLf
             wrk &= "   GIVEN DELIMITER SPECIFIED."
-            Using AsayMsg As New MsgForm
-                AsayMsg.MsgText = wrk
-                AsayMsg.ShowDialog()
-                AsayMsg.Dispose()
+            Using NewMsg As New MsgForm
+                NewMsg.MsgText = wrk
+                NewMsg.ShowDialog()
+                NewMsg.Dispose()
             End Using
             Me.Close()
             Exit Sub
@@ -404,9 +404,9 @@ Public Class ToDgrid
     End Sub
 
     Private Sub ButtHelp_Click(sender As Object, e As EventArgs) Handles ButtHelp.Click
-        Using AsayMsg As New GridHelp
-            AsayMsg.ShowDialog()
-            AsayMsg.Dispose()
+        Using AskHelp As New GridHelp
+            AskHelp.ShowDialog()
+            AskHelp.Dispose()
         End Using
     End Sub
 
