@@ -6,7 +6,6 @@ Public Class OFDialog
 
     Dim wrk As String
     Dim wrkI As Integer
-    Dim cur As Cursor
     Dim Tq As Integer
     Dim Drv As String
     Dim logonFailed As Boolean = False
@@ -98,8 +97,7 @@ Loop2:
 
             ' Network lookups can block, and DoEvents lets the wait cursor show first.
             If Mid(TxtFile.Text, 1, 2) = "\\" Then
-                cur = Cursors.WaitCursor
-                Me.Cursor = cur
+                Me.Cursor = Cursors.WaitCursor
                 Application.DoEvents()
             End If
 
@@ -155,8 +153,7 @@ Loop2:
                     If Mid(TxtFile.Text, 1, 2) <> "\\" Then
                         ChDir(Form1.CurrentDir)
                     Else
-                        cur = Cursors.Default
-                        Me.Cursor = cur
+                        Me.Cursor = Cursors.Default
                     End If
                     TxtFile.Text = ""
                     TxtFile.Focus()
@@ -183,15 +180,13 @@ Loop2:
                     If Mid(TxtFile.Text, 1, 2) <> "\\" Then
                         ChDir(Form1.CurrentDir)
                     Else
-                        cur = Cursors.Default
-                        Me.Cursor = cur
+                        Me.Cursor = Cursors.Default
                     End If
                     TxtFile.Text = ""
                     TxtFile.Focus()
                     Exit Sub
                 End If
-                cur = Cursors.Default
-                Me.Cursor = cur
+                Me.Cursor = Cursors.Default
                 Application.DoEvents()
                 wrk = "FILE Not FOUND"
                 Using msg = New MsgForm()
@@ -203,8 +198,7 @@ Loop2:
             Else
 
 
-                cur = Cursors.Default
-                Me.Cursor = cur
+                Me.Cursor = Cursors.Default
                 Application.DoEvents()
 
                 Form1.Encod = ddEncode.SelectedItem
@@ -251,8 +245,7 @@ Loop2:
     Private Sub SetCredentials()
 
         logonFailed = False
-        cur = Cursors.Default
-        Me.Cursor = cur
+        Me.Cursor = Cursors.Default
         Application.DoEvents()
 
         ' Tq is the first backslash after the leading "\\", so for \\PC1\share\a.txt it is 6 and
@@ -261,8 +254,8 @@ Loop2:
         Tq = InStr(3, TxtFile.Text, "\")
         If Tq <> 0 Then
 
-            Dim p1 = New String("")
-            Dim p2 = New String("")
+            Dim p1 As String = ""
+            Dim p2 As String = ""
             Using wct = New UserPwd()
                 wct.TargMachine = Mid(TxtFile.Text, 3, Tq - 3)
                 wct.TargFolder = TxtFile.Text
@@ -285,8 +278,7 @@ Loop2:
                 wct.Dispose()
             End Using
             If logonFailed Then
-                cur = Cursors.Default
-                Me.Cursor = cur
+                Me.Cursor = Cursors.Default
                 wrk = ""
                 wrk = vbCrLf & "Not Found." & vbCrLf & vbCrLf
                 wrk = wrk & "BE CERTAIN THAT:" & vbCrLf
@@ -301,8 +293,7 @@ Loop2:
 
 
             Else
-                cur = Cursors.WaitCursor
-                Me.Cursor = cur
+                Me.Cursor = Cursors.WaitCursor
                 Application.DoEvents()
 
                 ' Drops the file name and its backslash: \\PC1\share\a.txt (17 chars) minus
@@ -313,8 +304,7 @@ Loop2:
 
                 ExecuteNetUse(wrk, p1, p2, 3000)
 
-                cur = Cursors.Default
-                Me.Cursor = cur
+                Me.Cursor = Cursors.Default
             End If
         End If
     End Sub
@@ -379,7 +369,7 @@ Loop2:
 
     Private Sub ddEncode_KeyPress(sender As Object, e As KeyPressEventArgs) Handles ddEncode.KeyPress
         ' Only Enter gets through, so the list cannot be typed into.
-        If e.KeyChar <> Chr(13) Then
+        If e.KeyChar <> vbCr Then
             e.Handled = True
         End If
     End Sub
