@@ -348,9 +348,8 @@ AfterLogon:
         Return result
     End Function
     Private Sub TxtMachine_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtMachine.KeyDown
-        ' Key code 13 is Enter. With the logon fields showing, Enter moves to the user name;
-        ' otherwise it submits.
-        If e.KeyCode = 13 Then
+        ' With the logon fields showing, Enter moves to the user name; otherwise it submits.
+        If e.KeyCode = Keys.Enter Then
             If TxtUser.Visible Then
                 TxtUser.Focus()
             Else
@@ -359,12 +358,12 @@ AfterLogon:
         End If
     End Sub
     Private Sub TxtUser_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtUser.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             TxtPwd.Focus()
         End If
     End Sub
     Private Sub TxtPwd_KeyDown(ByVal sender As Object, ByVal e As System.Windows.Forms.KeyEventArgs) Handles TxtPwd.KeyDown
-        If e.KeyCode = 13 Then
+        If e.KeyCode = Keys.Enter Then
             Button1_Click(sender, e)
         End If
     End Sub
@@ -378,7 +377,7 @@ AfterLogon:
     End Sub
     Private Sub ButtPw_Click(sender As Object, e As EventArgs) Handles ButtPw.Click
         ' An empty PasswordChar turns masking off.
-        If CStr(TxtPwd.PasswordChar) = "#" Then
+        If TxtPwd.PasswordChar = "#" Then
             TxtPwd.PasswordChar = ""
             ButtPw.Text = "Hide Pwd"
         Else
