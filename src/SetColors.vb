@@ -57,7 +57,7 @@ Public Class SetColors
             cRed = Mid(hldReg, pos, 3)
             cGreen = Mid(hldReg, pos + 3, 3)
             cBlue = Mid(hldReg, pos + 6, 3)
-            GoTo LD125
+            GoTo SkipDefaults
         End If
         ' Only a blank red slot triggers these per-field defaults. A pos not listed here leaves
         ' the previous field's values in place.
@@ -101,7 +101,7 @@ Public Class SetColors
             cGreen = 255
             cBlue = 255
         End If
-LD125:
+SkipDefaults:
     End Sub
 
     Private Sub Button1_Click(sender As Object, e As EventArgs) Handles Button1.Click
@@ -275,16 +275,16 @@ LD125:
                 '         1234567890123456789012345678901234567890123456789012345678901234567890123456789012345678
                 'hldReg 1  1282551280  0  0  12864 0  25525525525525525564 0  64 0  0  255255255255 2550  0  2550
                 Mid(hldReg, 24, 72) = "1282551280  0  0  12864 0  25525525525525525564 0  64 0  0  255255255255"
-                GoTo RG12
+                GoTo ShowTemplate
             ' Each template string is 72 characters long: eight 9-column fields covering columns
             ' 24–95. A shorter string would leave the old tail in place.
             Case "Patriotic Colors"
                 Mid(hldReg, 24, 72) = "0  0  2552552552550  2550    0  0  02552550  64 0  64 2550  0  255255255"
-                GoTo RG12
+                GoTo ShowTemplate
         End Select
         ' An unrecognised entry changes nothing and skips the refresh.
         Exit Sub
-RG12:
+ShowTemplate:
         Show8Flds()
     End Sub
 
